@@ -299,7 +299,7 @@ Public Class Main
                         curr = Color.FromArgb(102, 102, 102)
                     End If
                 End If
-                g1.FillRectangle(New SolidBrush(curr), i, f, i + (imagewidth / 8), f + (imagewidth / 8))
+                g1.FillRectangle(New SolidBrush(curr), New RectangleF(i, f, i + (imagewidth / 8), f + (imagewidth / 8)))
             Next
         Next
         pbImage.BackgroundImage = bm1.Clone
@@ -933,7 +933,7 @@ Public Class Main
         ' stripped and empty lines dropped, so blank lines do not shift the pairing. An odd number
         ' of lines makes the last x + 1 read fail, and the whole list is then discarded, falling
         ' back to the English text.
-        Dim languageFile() As String = My.Computer.FileSystem.ReadAllText("Translations\" & currentLanguage & ".txt").Replace(vbCr, "").Split(vbLf, StringSplitOptions.RemoveEmptyEntries)
+        Dim languageFile() As String = My.Computer.FileSystem.ReadAllText("Translations\" & currentLanguage & ".txt").Replace(vbCr, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         languageList = New List(Of StringPairs)
         Dim x As Integer = 0
         Try
