@@ -651,7 +651,7 @@ Public Class Main
                             ' "Unnamed-1-1_sign_PaintingCanvas_C.pnt" and
                             ' "Unnamed-1-2_sign_PaintingCanvas_C.pnt", row first, then column.
                             neme = neme.Replace("_sign_PaintingCanvas_C", "")
-                            SavePnt(IO.Path.GetDirectoryName(SaveFileDialog2.FileName) & "\" & neme & "-" & (c2 + 1) & "-" & (c1 + 1) & "_sign_PaintingCanvas_C.pnt", temp, " " & (c2 + 1) & "-" & (c1 + 1))
+                            SavePnt(IO.Path.GetDirectoryName(SaveFileDialog2.FileName) & "/" & neme & "-" & (c2 + 1) & "-" & (c1 + 1) & "_sign_PaintingCanvas_C.pnt", temp, " " & (c2 + 1) & "-" & (c1 + 1))
                         Next
                     Next
                 End Using
@@ -924,7 +924,7 @@ Public Class Main
             ApplyLanguage()
             Exit Sub
         End If
-        If Not File.Exists("Translations\" & currentLanguage & ".txt") Then
+        If Not File.Exists("Translations/" & currentLanguage & ".txt") Then
             languageList = Nothing
             MsgBox("Language file does not exist!")
             Exit Sub
@@ -933,7 +933,7 @@ Public Class Main
         ' stripped and empty lines dropped, so blank lines do not shift the pairing. An odd number
         ' of lines makes the last x + 1 read fail, and the whole list is then discarded, falling
         ' back to the English text.
-        Dim languageFile() As String = My.Computer.FileSystem.ReadAllText("Translations\" & currentLanguage & ".txt").Replace(vbCr, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim languageFile() As String = My.Computer.FileSystem.ReadAllText("Translations/" & currentLanguage & ".txt").Replace(vbCr, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         languageList = New List(Of StringPairs)
         Dim x As Integer = 0
         Try
