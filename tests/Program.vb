@@ -1,0 +1,110 @@
+' Test helper: starts the program through its own entry point on a thread of its own, in a
+' working folder of the tests' own (holding copies of Templates and Translations), and runs test
+' steps on that thread, where the program's default instances are the forms on screen. Modal
+' windows that a step opens are answered here.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Program
+    Public ReadOnly Folder As String = MakeFolder()
+    ''' <summary>The texts of the message boxes answered so far.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private ui As Threading.Thread
+    Private shown As Form
+    Private ReadOnly answered As New HashSet(Of Form)
+
+    Private Function MakeFolder() As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "arkpnt-tests-" & Guid.NewGuid.ToString("N"))
+        For Each name In {"Templates", "Translations"}
+            My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), Path.Combine(dir, name))
+        Next
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If ui IsNot Nothing AndAlso ui.IsAlive Then Run(Sub() Main.Close()) : ui.Join(30000)
+        Return dir
+    End Function
+
+    ''' <summary>The program's main form on screen; the program is started when none runs.</summary>
+    Public ReadOnly Property Main As Form
+        Get
+            If ui Is Nothing OrElse Not ui.IsAlive Then Start()
+            Return shown
+        End Get
+    End Property
+
+    Private Sub Start()
+        Dim before = shown
+        Environment.CurrentDirectory = Folder
+        Dim exe = GetType(ARKPntEditor.Main).Assembly.Location
+        ui = New Threading.Thread(Sub() AppDomain.CurrentDomain.ExecuteAssembly(exe)) With {.IsBackground = True}
+        ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.Start()
+        Dim limit = Now.AddSeconds(60)
+        Do
+            If Now > limit Then Throw New TimeoutException("the main window did not show")
+            Threading.Thread.Sleep(50)
+            Try
+                shown = Application.OpenForms.OfType(Of ARKPntEditor.Main).FirstOrDefault(Function(f) f IsNot before AndAlso f.Visible)
+            Catch ex As InvalidOperationException
+            End Try
+        Loop While shown Is Nothing
+    End Sub
+
+    ''' <summary>Closes the program as its user does and starts it again.</summary>
+    Public Sub Restart()
+        Run(Sub() Main.Close())
+        ui.Join(30000)
+        Start()
+    End Sub
+
+    ''' <summary>
+    ''' Runs step on the program's thread. Each modal window that it opens takes the next answer:
+    ''' a path for a file dialog, a MsgBoxResult for a message box, whose text goes to Messages.
+    ''' </summary>
+    Public Sub Run(stepOnUi As Action, ParamArray answers() As Object)
+        Dim form = Main
+        Dim left As New Queue(Of Object)(answers)
+        Dim done = form.BeginInvoke(stepOnUi)
+        Dim poll As IAsyncResult = Nothing
+        Dim limit = Now.AddSeconds(120)
+        Do Until done.AsyncWaitHandle.WaitOne(50)
+            If Now > limit Then Throw New TimeoutException("a step did not end")
+            If poll Is Nothing OrElse poll.IsCompleted Then poll = form.BeginInvoke(Sub() Answer(left))
+        Loop
+        form.EndInvoke(done)
+        Assert.Empty(left)
+    End Sub
+
+    Private Sub Answer(left As Queue(Of Object))
+        For Each f In Application.OpenForms.OfType(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse Not answered.Add(f) Then Continue For
+            Dim text = Member(f, "msgbox_text")
+            If text IsNot Nothing Then Messages.Add(text)
+            Dim reply = If(left.Count > 0, left.Dequeue(), MsgBoxResult.Cancel)
+            If TypeOf reply Is String Then
+                Dim dialog = Member(f, "owner")
+                Member(dialog, "fileNameComboBox").Text = reply
+                Member(dialog, "openSaveButton").PerformClick()
+            Else
+                f.DialogResult = CInt(reply)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The program's default instance of a form (My.Forms), on the program's thread.</summary>
+    Public Function Forms(name As String) As Form
+        Dim myProject = GetType(ARKPntEditor.Main).Assembly.GetType("ARKPntEditor.My.MyProject")
+        Return CallByName(myProject.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), name, CallType.Get)
+    End Function
+
+    ''' <summary>A field or property of any access, found on the type or its bases; Nothing if none.</summary>
+    Public Function Member(target As Object, name As String) As Object
+        Const all = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly
+        Dim t = target.GetType()
+        Do While t IsNot Nothing
+            Dim p = t.GetProperty(name, all)
+            If p IsNot Nothing Then Return p.GetValue(target)
+            Dim f = t.GetField(name, all)
+            If f IsNot Nothing Then Return f.GetValue(target)
+            t = t.BaseType
+        Loop
+        Return Nothing
+    End Function
+End Module

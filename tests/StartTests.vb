@@ -1,0 +1,13 @@
+Public Class StartTests
+    <Fact>
+    Public Sub StartsWithTitleAndTheArkColors()
+        Run(Sub()
+                Assert.Same(Forms("Main"), Main)
+                Assert.Equal("ARKpnt Editor v1.0", Main.Text)
+                Dim colors = Forms("Colors")
+                Dim boxes As Control = Member(colors, "tlpColors")
+                Assert.Equal(25, boxes.Controls.OfType(Of CheckBox).Count(Function(c) c.Checked))
+                Assert.Equal("25/25", Member(colors, "lblColors").Text)
+            End Sub)
+    End Sub
+End Class
