@@ -88,6 +88,49 @@ Module Program
         Next
     End Sub
 
+    ''' <summary>A part of the main form (a control, a menu entry or a field), on the program's thread.</summary>
+    Public Function Part(name As String) As Object
+        Return Member(Main, name)
+    End Function
+
+    ''' <summary>Opens a .pnt file as its user does, through "Load ARKpnt file".</summary>
+    Public Sub Load(file As String)
+        Run(Sub() Part("btnLoadpnt").PerformClick(), file)
+    End Sub
+
+    ''' <summary>Writes a .pnt file of w x h pixels into the tests' folder, each pixel the ID that id gives.</summary>
+    Public Function Pnt(name As String, w As Integer, h As Integer, id As Func(Of Integer, Integer, Byte)) As String
+        Dim bytes(19 + w * h) As Byte
+        bytes(4) = w Mod 256 : bytes(5) = w \ 256 : bytes(8) = h Mod 256 : bytes(9) = h \ 256 : bytes(18) = 1
+        For y = 0 To h - 1
+            For x = 0 To w - 1
+                bytes(20 + y * w + x) = id(x, y)
+            Next
+        Next
+        Dim file = Path.Combine(Folder, name)
+        IO.File.WriteAllBytes(file, bytes)
+        Return file
+    End Function
+
+    ''' <summary>256x256: Red (ID 1) above Blue (ID 3) in the left half, the right half transparent.</summary>
+    Public Function RedBlue() As String
+        Return Pnt("redblue.pnt", 256, 256, Function(x, y) If(x >= 128, 0, If(y < 128, 1, 3)))
+    End Function
+
+    ''' <summary>Writes a PNG of w x h pixels into the tests' folder.</summary>
+    Public Function Png(name As String, w As Integer, h As Integer, color As Func(Of Integer, Integer, Color)) As String
+        Dim file = Path.Combine(Folder, name)
+        Using picture As New Bitmap(w, h)
+            For y = 0 To h - 1
+                For x = 0 To w - 1
+                    picture.SetPixel(x, y, color(x, y))
+                Next
+            Next
+            picture.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        Return file
+    End Function
+
     ''' <summary>The program's default instance of a form (My.Forms), on the program's thread.</summary>
     Public Function Forms(name As String) As Form
         Dim myProject = GetType(ARKPntEditor.Main).Assembly.GetType("ARKPntEditor.My.MyProject")
