@@ -614,11 +614,11 @@ Public Class Main
     ''' cut into 256x256 tiles, one file per tile, all written with the same header.
     ''' </summary>
     Private Sub btnSavepnt_Click(sender As Object, e As EventArgs) Handles btnSavepnt.Click
-        If pbImage.Image Is Nothing Then Exit Sub
         If initialbytes Is Nothing Then
             MsgBox(gt("You have to load a .pnt file first or select a template!"))
             Exit Sub
         End If
+        If pbImage.Image Is Nothing Then Exit Sub
         If Not (pbImage.Image.Width = imagewidth) Or Not (pbImage.Image.Height = imageheight) Then
             MsgBox(String.Format(gt("Image size does not match template file!") & vbNewLine &
                    gt("You have to use a {0}x{1} size image"), imagewidth, imageheight))
@@ -727,10 +727,11 @@ Public Class Main
     ''' </summary>
     Private Function TranslateColor(ByRef _Color As System.Drawing.Color) As Byte
         For i As Integer = 0 To _palette.Count - 1
-            If _Color = _palette(i).Color Then
+            If _Color.ToArgb = _palette(i).Color.ToArgb Then
                 Return _palette(i).ID
             End If
         Next
+        If _Color.A <> 0 Then translateChanges += 1
         Return 0
     End Function
 
@@ -1216,6 +1217,9 @@ Public Class Main
         PanelConvert.Visible = True
         Windows.Forms.Application.DoEvents()
 
+        For i As Integer = 0 To _palette.Count - 1
+            colorsUsed(i) = 0
+        Next
         Dim original As Drawing.Bitmap = CType(originalImage.Clone, Drawing.Bitmap)
         Dim newimage As New System.Drawing.Bitmap(original.Width, original.Height)
 
