@@ -10,7 +10,6 @@ Module Program
     Public ReadOnly Messages As New List(Of String)
     Private ui As Threading.Thread
     Private shown As Form
-    Private ReadOnly answered As New HashSet(Of Form)
 
     Private Function MakeFolder() As String
         Dim dir = Path.Combine(Path.GetTempPath(), "arkpnt-tests-" & Guid.NewGuid.ToString("N"))
@@ -47,10 +46,12 @@ Module Program
         Loop While shown Is Nothing
     End Sub
 
-    ''' <summary>Closes the program as its user does and starts it again.</summary>
+    ''' <summary>Closes the program as its user does, if it runs, and starts it again.</summary>
     Public Sub Restart()
-        Run(Sub() Main.Close())
-        ui.Join(30000)
+        If ui IsNot Nothing AndAlso ui.IsAlive Then
+            Run(Sub() Main.Close())
+            ui.Join(30000)
+        End If
         Start()
     End Sub
 
@@ -61,18 +62,19 @@ Module Program
     Public Sub Run(stepOnUi As Action, ParamArray answers() As Object)
         Dim form = Main
         Dim left As New Queue(Of Object)(answers)
+        Dim answered As New HashSet(Of Form)
         Dim done = form.BeginInvoke(stepOnUi)
         Dim poll As IAsyncResult = Nothing
         Dim limit = Now.AddSeconds(120)
         Do Until done.AsyncWaitHandle.WaitOne(50)
             If Now > limit Then Throw New TimeoutException("a step did not end")
-            If poll Is Nothing OrElse poll.IsCompleted Then poll = form.BeginInvoke(Sub() Answer(left))
+            If poll Is Nothing OrElse poll.IsCompleted Then poll = form.BeginInvoke(Sub() Answer(left, answered))
         Loop
         form.EndInvoke(done)
         Assert.Empty(left)
     End Sub
 
-    Private Sub Answer(left As Queue(Of Object))
+    Private Sub Answer(left As Queue(Of Object), answered As HashSet(Of Form))
         For Each f In Application.OpenForms.OfType(Of Form).ToList()
             If Not f.Modal OrElse Not f.Visible OrElse Not answered.Add(f) Then Continue For
             Dim text = Member(f, "msgbox_text")

@@ -1,6 +1,7 @@
 Public Class StartTests
     <Fact>
     Public Sub StartsWithTitleAndTheArkColors()
+        Restart()
         Run(Sub()
                 Assert.Same(Forms("Main"), Main)
                 Assert.Equal("ARKpnt Editor v1.0", Main.Text)

@@ -1,0 +1,25 @@
+Public Class SettingsTests
+    Private Shared Sub Choose(menu As String, entry As String)
+        Dim button As ToolStripDropDownButton = Part(menu)
+        button.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = entry).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub TheNextStartRestoresLanguagePaletteAndBounds()
+        Dim bounds As New Rectangle(40, 30, 700, 420)
+        Run(Sub()
+                Choose("tsddLanguage", "German")
+                Choose("tsddPalette", "Atlas")
+                Main.Bounds = bounds
+            End Sub)
+        Restart()
+        Run(Sub()
+                Assert.Equal("ARKpnt-Datei &laden", Part("btnLoadpnt").Text)
+                Assert.True(Part("tsmPalleteAtlas").Checked)
+                Assert.Equal(52, Part("colorcbs").Length - 1)
+                Assert.Equal(bounds, Main.Bounds)
+                Choose("tsddLanguage", "English")
+                Choose("tsddPalette", "ARK")
+            End Sub)
+    End Sub
+End Class
