@@ -8,10 +8,6 @@ Public Class ColorsTests
         Return Member(Forms("Colors"), "lblColors").Text
     End Function
 
-    Private Shared Function Shown() As Bitmap
-        Return Part("pbImage").Image
-    End Function
-
     <Fact>
     Public Sub AllNoneAndInvertSetTheBoxes()
         Load(RedBlue())
@@ -38,11 +34,11 @@ Public Class ColorsTests
                 Member(form, "btnAll").PerformClick()
                 Part("colorcbs")(1).Checked = False
                 Member(form, "btnUpdate").PerformClick()
-                Assert.Equal(ColorTranslator.FromHtml("#94321c").ToArgb, Shown.GetPixel(9, 9).ToArgb)
+                Assert.Equal(ColorTranslator.FromHtml("#94321c").ToArgb, Picture.GetPixel(9, 9).ToArgb)
                 Assert.Equal("1/25", Label())
                 Part("colorcbs")(1).Checked = True
                 Member(form, "btnUpdate").PerformClick()
-                Assert.Equal(Color.Red.ToArgb, Shown.GetPixel(9, 9).ToArgb)
+                Assert.Equal(Color.Red.ToArgb, Picture.GetPixel(9, 9).ToArgb)
                 Assert.False(Part("colorcbs")(20).Checked)
                 Assert.Equal("1/25", Label())
             End Sub)
@@ -54,7 +50,7 @@ Public Class ColorsTests
         Run(Sub()
                 Dim form = Colors()
                 Dim update As Button = Member(form, "btnUpdate")
-                Dim before = Shown()
+                Dim before = Picture()
                 Dim during = ""
                 Main.BeginInvoke(Sub()
                                      during = update.Text
@@ -64,7 +60,7 @@ Public Class ColorsTests
                 update.PerformClick()
                 Assert.Equal("Abort|Aborting...", during)
                 Assert.Equal("Update image", update.Text)
-                Assert.Same(before, Shown())
+                Assert.Same(before, Picture())
                 form.Close()
                 Assert.False(form.Visible)
                 Assert.False(form.IsDisposed)
@@ -78,12 +74,12 @@ Public Class ColorsTests
                 Part("tsmPalleteAtlas").PerformClick()
                 Dim atlas = CType(Part("_palette"), Array).Cast(Of Object).Select(Function(p) CType(p.Color, Color).ToArgb).ToList()
                 Assert.Equal(52, Part("colorcbs").Length - 1)
-                Assert.Contains(Shown.GetPixel(0, 0).ToArgb, atlas)
-                Assert.NotEqual(ColorTranslator.FromHtml("#756046").ToArgb, Shown.GetPixel(0, 0).ToArgb)
+                Assert.Contains(Picture.GetPixel(0, 0).ToArgb, atlas)
+                Assert.NotEqual(ColorTranslator.FromHtml("#756046").ToArgb, Picture.GetPixel(0, 0).ToArgb)
                 Assert.Equal("1/52", Label())
                 Part("tsmPalleteARK").PerformClick()
                 Assert.Equal(25, Part("colorcbs").Length - 1)
-                Assert.Equal(ColorTranslator.FromHtml("#756046").ToArgb, Shown.GetPixel(0, 0).ToArgb)
+                Assert.Equal(ColorTranslator.FromHtml("#756046").ToArgb, Picture.GetPixel(0, 0).ToArgb)
                 Assert.Equal("1/25", Label())
             End Sub)
     End Sub

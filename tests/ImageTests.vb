@@ -1,25 +1,12 @@
 Public Class ImageTests
-    Private Shared Sub Template()
-        Run(Sub()
-                Part("cbTemplates").SelectedIndex = 0
-                Part("cbTemplates").SelectedIndex = 2
-            End Sub)
-    End Sub
-
-    Private Shared Function Checked() As String()
-        Dim colorcbs As CheckBox() = Part("colorcbs")
-        Return colorcbs.Skip(1).Where(Function(c) c.Checked).Select(Function(c) c.Text).ToArray()
-    End Function
-
     <Fact>
     Public Sub LoadImageReducesToTheNearestColors()
         Template()
         Dim image = Png("near.png", 256, 256, Function(x, y) If(y < 100, Color.FromArgb(250, 10, 10), Color.FromArgb(10, 10, 240)))
         Run(Sub() Part("btnLoadImage").PerformClick(), image, MsgBoxResult.Yes)
         Run(Sub()
-                Dim shown As Bitmap = Part("pbImage").Image
-                Assert.Equal(Color.Red.ToArgb, shown.GetPixel(5, 5).ToArgb)
-                Assert.Equal(Color.Blue.ToArgb, shown.GetPixel(5, 200).ToArgb)
+                Assert.Equal(Color.Red.ToArgb, Picture.GetPixel(5, 5).ToArgb)
+                Assert.Equal(Color.Blue.ToArgb, Picture.GetPixel(5, 200).ToArgb)
                 Assert.Equal({"Red", "Blue"}, Checked())
             End Sub)
     End Sub
@@ -29,7 +16,7 @@ Public Class ImageTests
         Template()
         Run(Sub() Part("btnLoadImage").PerformClick(), Png("asis.png", 256, 256, Function(x, y) Color.FromArgb(250, 10, 10)), MsgBoxResult.No)
         Run(Sub()
-                Assert.Equal(Color.FromArgb(250, 10, 10).ToArgb, Part("pbImage").Image.GetPixel(3, 3).ToArgb)
+                Assert.Equal(Color.FromArgb(250, 10, 10).ToArgb, Picture.GetPixel(3, 3).ToArgb)
                 Assert.Equal(25, Checked().Length)
             End Sub)
         Run(Sub() Part("btnLoadImage").PerformClick(), Png("small.png", 128, 128, Function(x, y) Color.Red), MsgBoxResult.Ok)

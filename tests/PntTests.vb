@@ -1,8 +1,4 @@
 Public Class PntTests
-    Private Shared Function Picture() As Bitmap
-        Return Part("pbImage").Image
-    End Function
-
     <Fact>
     Public Sub LoadShowsThePaletteColorsAndChecksThem()
         Load(RedBlue())
@@ -10,8 +6,7 @@ Public Class PntTests
                 Assert.Equal(Color.Red.ToArgb, Picture.GetPixel(0, 0).ToArgb)
                 Assert.Equal(Color.Blue.ToArgb, Picture.GetPixel(127, 255).ToArgb)
                 Assert.Equal(0, Picture.GetPixel(128, 0).A)
-                Dim colorcbs As CheckBox() = Part("colorcbs")
-                Assert.Equal({"Red", "Blue"}, colorcbs.Skip(1).Where(Function(c) c.Checked).Select(Function(c) c.Text))
+                Assert.Equal({"Red", "Blue"}, Checked())
                 Assert.Equal("2/25", Member(Forms("Colors"), "lblColors").Text)
             End Sub)
     End Sub
@@ -40,10 +35,7 @@ Public Class PntTests
 
     <Fact>
     Public Sub SavingAColorOutsideThePaletteWritesZeroAndWarns()
-        Run(Sub()
-                Part("cbTemplates").SelectedIndex = 0
-                Part("cbTemplates").SelectedIndex = 2
-            End Sub)
+        Template()
         Dim image = Png("outside.png", 256, 256, Function(x, y) If(x = 0, Color.FromArgb(250, 10, 10), Color.Red))
         Run(Sub() Part("btnLoadImage").PerformClick(), image, MsgBoxResult.No)
         Dim saved = Path.Combine(Folder, "outside.pnt")
@@ -56,8 +48,7 @@ Public Class PntTests
 
     <Fact>
     Public Sub SaveRefusesAnotherSizeAndAMissingHeader()
-        Load(RedBlue())
-        ' A header whose width is read before its height is refused leaves that width behind.
+        ' A file whose width is taken before its height is refused leaves that width behind.
         Dim bytes = File.ReadAllBytes(RedBlue())
         bytes(5) = 2 : bytes(9) = 13
         File.WriteAllBytes(Path.Combine(Folder, "wide.pnt"), bytes)

@@ -100,6 +100,25 @@ Module Program
         Run(Sub() Part("btnLoadpnt").PerformClick(), file)
     End Sub
 
+    ''' <summary>Picks the shipped template from the list, as its user does.</summary>
+    Public Sub Template()
+        Run(Sub()
+                Part("cbTemplates").SelectedIndex = 0
+                Part("cbTemplates").SelectedIndex = 2
+            End Sub)
+    End Sub
+
+    ''' <summary>The picture shown, on the program's thread.</summary>
+    Public Function Picture() As Bitmap
+        Return Part("pbImage").Image
+    End Function
+
+    ''' <summary>The texts of the checked colour boxes, on the program's thread.</summary>
+    Public Function Checked() As String()
+        Dim colorcbs As CheckBox() = Part("colorcbs")
+        Return colorcbs.Skip(1).Where(Function(c) c.Checked).Select(Function(c) c.Text).ToArray()
+    End Function
+
     ''' <summary>Writes a .pnt file of w x h pixels into the tests' folder, each pixel the ID that id gives.</summary>
     Public Function Pnt(name As String, w As Integer, h As Integer, id As Func(Of Integer, Integer, Byte)) As String
         Dim bytes(19 + w * h) As Byte

@@ -1,10 +1,9 @@
 Public Class TemplateTests
     <Fact>
     Public Sub PickingTheTemplateLoadsIt()
+        Template()
         Run(Sub()
-                Part("cbTemplates").SelectedIndex = 0
-                Part("cbTemplates").SelectedIndex = 2
-                Assert.Equal(New Size(256, 256), Part("pbImage").Image.Size)
+                Assert.Equal(New Size(256, 256), Picture.Size)
                 Assert.EndsWith("Template size: 256 x 256", Main.Text)
             End Sub)
     End Sub
@@ -19,7 +18,7 @@ Public Class TemplateTests
                 Part("cbX").SelectedIndex = 1
                 Part("cbY").SelectedIndex = 0
                 Part("btnOK").PerformClick()
-                Assert.Equal(New Size(512, 256), Part("pbImage").Image.Size)
+                Assert.Equal(New Size(512, 256), Picture.Size)
                 Assert.EndsWith("(2x1)", Main.Text)
             End Sub)
         Run(Sub() Part("btnSavepnt").PerformClick(), Path.Combine(dir, "Unnamed_sign_PaintingCanvas_C.pnt"))
