@@ -16,7 +16,7 @@ Module Program
         For Each name In {"Templates", "Translations"}
             My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), Path.Combine(dir, name))
         Next
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If ui IsNot Nothing AndAlso ui.IsAlive Then Run(Sub() Main.Close()) : ui.Join(30000)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Close()
         Return dir
     End Function
 
@@ -46,12 +46,17 @@ Module Program
         Loop While shown Is Nothing
     End Sub
 
-    ''' <summary>Closes the program as its user does, if it runs, and starts it again.</summary>
-    Public Sub Restart()
+    ''' <summary>Closes the program as its user does, if it runs.</summary>
+    Private Sub Close()
         If ui IsNot Nothing AndAlso ui.IsAlive Then
             Run(Sub() Main.Close())
             ui.Join(30000)
         End If
+    End Sub
+
+    ''' <summary>Closes the program, if it runs, and starts it again.</summary>
+    Public Sub Restart()
+        Close()
         Start()
     End Sub
 
@@ -98,6 +103,12 @@ Module Program
     ''' <summary>Opens a .pnt file as its user does, through "Load ARKpnt file".</summary>
     Public Sub Load(file As String)
         Run(Sub() Part("btnLoadpnt").PerformClick(), file)
+    End Sub
+
+    ''' <summary>Clicks the entry of a drop-down menu of the main form, on the program's thread.</summary>
+    Public Sub Choose(menu As String, entry As String)
+        Dim button As ToolStripDropDownButton = Part(menu)
+        button.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = entry).PerformClick()
     End Sub
 
     ''' <summary>Picks the shipped template from the list, as its user does.</summary>

@@ -1,9 +1,4 @@
 Public Class SettingsTests
-    Private Shared Sub Choose(menu As String, entry As String)
-        Dim button As ToolStripDropDownButton = Part(menu)
-        button.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = entry).PerformClick()
-    End Sub
-
     <Fact>
     Public Sub TheNextStartRestoresLanguagePaletteAndBounds()
         Dim bounds As New Rectangle(40, 30, 700, 420)

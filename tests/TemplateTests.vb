@@ -39,11 +39,8 @@ Public Class TemplateTests
             End Sub)
     End Sub
 
-    Private Sub Choose(language As String, ParamArray answers() As Object)
-        Run(Sub()
-                Dim menu As ToolStripDropDownButton = Part("tsddLanguage")
-                menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = language).PerformClick()
-            End Sub, answers)
+    Private Sub Language(name As String, ParamArray answers() As Object)
+        Run(Sub() Choose("tsddLanguage", name), answers)
     End Sub
 
     Private Sub AssertTexts(load As String, colors As String, cost As String, red As String)
@@ -57,21 +54,21 @@ Public Class TemplateTests
 
     <Fact>
     Public Sub LanguagesTranslateAndSwitchBack()
-        Choose("German")
+        Language("German")
         AssertTexts("ARKpnt-Datei &laden", "Farben", "Farbkosten", "Rot")
-        Choose("English")
+        Language("English")
         AssertTexts("&Load ARKpnt file", "Colors", "Color costs", "Red")
 
         Dim file = Path.Combine(Folder, "Translations", "German.txt")
         Dim german = IO.File.ReadAllText(file)
         Try
             IO.File.WriteAllText(file, "Red" & vbLf & "Rot" & vbLf & "Colors" & vbLf)
-            Choose("German", MsgBoxResult.Ok)
+            Language("German", MsgBoxResult.Ok)
             Assert.Equal("Error with language file!", Messages.Last())
             AssertTexts("&Load ARKpnt file", "Colors", "Color costs", "Red")
         Finally
             IO.File.WriteAllText(file, german)
-            Choose("English")
+            Language("English")
         End Try
     End Sub
 End Class

@@ -7,9 +7,9 @@ dotnet build -nologo -v q ARKPntEditor.Tests.vbproj || { echo "0 passed, 1 faile
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 home=$(mktemp -d)
 screen=(); [ -z "$DISPLAY" ] && screen=(xvfb-run -a -s "-screen 0 1280x1024x24")
-HOME="$home" timeout 900 "${screen[@]}" mono "$runner" bin/Debug/net48/ARKPntEditor.Tests.dll -parallel none | tee "$home/out"
-rm -rf "$home/.mono"
+HOME="$home" timeout 900 "${screen[@]}" mono "$runner" bin/Debug/net48/ARKPntEditor.Tests.dll | tee "$home/out"
 summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' "$home/out" | tail -1)
+rm -rf "$home"
 read -r total errors failed <<< "$(echo "$summary" | tr -dc '0-9 ')"
 [ -z "$summary" ] && { total=1; errors=1; failed=0; }
 echo "$((total - errors - failed)) passed, $((errors + failed)) failed"
