@@ -67,7 +67,7 @@ Public Class Main
     ''' left, so a 256x256 file is 20 + 65536 bytes long. Pixels with byte 0 stay transparent.
     ''' </summary>
     Private Sub LoadPnt(filename As String)
-        Dim Binary As New BinaryReader(File.Open(filename, FileMode.Open))
+        Dim Binary As New BinaryReader(File.OpenRead(filename))
         Dim pntffile() As Byte = Binary.ReadBytes(Binary.BaseStream.Length)
         Binary.Close()
 

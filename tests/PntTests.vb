@@ -12,6 +12,15 @@ Public Class PntTests
     End Sub
 
     <Fact>
+    Public Sub LoadReadsAFileThatIsOpenOnlyForReading()
+        Dim file = Pnt("held.pnt", 128, 128, Function(x, y) 3)
+        Using New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Load(file)
+        End Using
+        Run(Sub() Assert.Equal(Color.Blue.ToArgb, Picture.GetPixel(0, 0).ToArgb))
+    End Sub
+
+    <Fact>
     Public Sub LoadTakes128AndRefusesOtherSizes()
         Load(Pnt("small.pnt", 128, 128, Function(x, y) 1))
         Dim shown As Image = Nothing
