@@ -150,7 +150,9 @@ Public Class Main
                     End If
 
                     ' Starts at 1 because index 0 is the transparent entry with ID 0, handled
-                    ' above. Only the first palette entry with a matching ID is counted.
+                    ' above. Only the first palette entry with a matching ID is counted, and an ID
+                    ' missing from the palette leaves the pixel transparent.
+                    mypen.Color = Color.FromArgb(0)
                     For i As Integer = 1 To _palette.Count - 1
                         If b = _palette(i).ID Then
                             mypen.Color = _palette(i).Color
@@ -320,7 +322,9 @@ Public Class Main
 
         If OpenFileDialog2.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Dim fs As New System.IO.FileStream(OpenFileDialog2.FileName, System.IO.FileMode.Open, IO.FileAccess.Read)
-            Dim original As Drawing.Bitmap = Drawing.Bitmap.FromStream(fs)
+            Dim loaded As Drawing.Image = Drawing.Bitmap.FromStream(fs)
+            Dim original As New Drawing.Bitmap(loaded)
+            loaded.Dispose()
             fs.Close()
 
 
@@ -652,6 +656,7 @@ Public Class Main
                             ' "Unnamed-1-2_sign_PaintingCanvas_C.pnt", row first, then column.
                             neme = neme.Replace("_sign_PaintingCanvas_C", "")
                             SavePnt(IO.Path.GetDirectoryName(SaveFileDialog2.FileName) & "/" & neme & "-" & (c2 + 1) & "-" & (c1 + 1) & "_sign_PaintingCanvas_C.pnt", temp, " " & (c2 + 1) & "-" & (c1 + 1))
+                            temp.Dispose()
                         Next
                     Next
                 End Using
@@ -676,11 +681,12 @@ Public Class Main
     Private Function SavePnt(filename As String, image As Bitmap, Optional text As String = "") As Object
         pbConvert.Value = 0
         pbConvert.Maximum = imageheight
-        lblProgress.Text = gt("Saving .pnt file..." & text)
+        lblProgress.Text = gt("Saving .pnt file...") & text
         PanelConvert.Visible = True
+        Dim fs As System.IO.FileStream = Nothing
         Try
             translateChanges = 0
-            Dim fs As System.IO.FileStream = New System.IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
+            fs = New System.IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
             Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
             For i As Integer = 0 To initialbytes.Length - 1
                 bw.Write(initialbytes(i))
@@ -712,6 +718,11 @@ Public Class Main
             End If
             Return True
         Catch ex As Exception
+            ' Close releases the file even when it throws again on the bytes it could not write.
+            Try
+                If fs IsNot Nothing Then fs.Close()
+            Catch
+            End Try
             MsgBox(gt("An error occured while trying to save the file:") & vbNewLine & ex.Message.ToString, MsgBoxStyle.Critical, "ARKpnt Editor - " & gt("Error!"))
         End Try
         Me.Enabled = True
