@@ -87,6 +87,14 @@ Module Program
             Dim reply = If(left.Count > 0, left.Dequeue(), MsgBoxResult.Cancel)
             If TypeOf reply Is String Then
                 Dim dialog = Member(f, "owner")
+                ' Mono's Open waits for the thread that draws the pictures' thumbnails while that
+                ' thread waits for the dialog's own thread: that thread is let go without a wait.
+                Dim view = Member(dialog, "mwfFileView")
+                Dim thumbnails = view.GetType().GetField("thumbCreator", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If thumbnails.GetValue(view) IsNot Nothing Then
+                    thumbnails.FieldType.GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(thumbnails.GetValue(view), True)
+                    thumbnails.SetValue(view, Nothing)
+                End If
                 Member(dialog, "fileNameComboBox").Text = reply
                 Member(dialog, "openSaveButton").PerformClick()
             Else
