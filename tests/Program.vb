@@ -49,7 +49,11 @@ Module Program
     ''' <summary>Closes the program as its user does, if it runs.</summary>
     Private Sub Close()
         If ui IsNot Nothing AndAlso ui.IsAlive Then
-            Run(Sub() Main.Close())
+            ' Not through Run: closing opens no window to answer, and Run's answering could reach
+            ' the form after its window is gone.
+            Dim done = shown.BeginInvoke(New Action(AddressOf shown.Close))
+            If Not done.AsyncWaitHandle.WaitOne(30000) Then Throw New TimeoutException("the program did not close")
+            shown.EndInvoke(done)
             ui.Join(30000)
         End If
     End Sub
