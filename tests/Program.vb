@@ -94,10 +94,10 @@ Module Program
                 ' Mono's Open waits for the thread that draws the pictures' thumbnails while that
                 ' thread waits for the dialog's own thread: that thread is let go without a wait.
                 Dim view = Member(dialog, "mwfFileView")
-                Dim thumbnails = view.GetType().GetField("thumbCreator", BindingFlags.NonPublic Or BindingFlags.Instance)
-                If thumbnails.GetValue(view) IsNot Nothing Then
-                    thumbnails.FieldType.GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(thumbnails.GetValue(view), True)
-                    thumbnails.SetValue(view, Nothing)
+                Dim thumbnails = Member(view, "thumbCreator")
+                If thumbnails IsNot Nothing Then
+                    thumbnails.GetType().GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(thumbnails, True)
+                    view.GetType().GetField("thumbCreator", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(view, Nothing)
                 End If
                 Member(dialog, "fileNameComboBox").Text = reply
                 Member(dialog, "openSaveButton").PerformClick()
