@@ -68,39 +68,39 @@ Public Class Main
     ''' </summary>
     Private Sub LoadPnt(filename As String)
         Dim Binary As New BinaryReader(File.OpenRead(filename))
-        Dim pntffile() As Byte = Binary.ReadBytes(Binary.BaseStream.Length)
+        Dim pntFile() As Byte = Binary.ReadBytes(Binary.BaseStream.Length)
         Binary.Close()
 
         ' check if image size is supported
-        Select Case pntffile(5)
+        Select Case pntFile(5)
             ' Width comes from byte 5 as a count of 256-pixel units, so 2 gives 512 and 12 gives
             ' 3072. The only smaller size accepted is 128, with byte 5 at 0 and byte 4 at 128.
             ' Anything else is refused and the load stops. A file shorter than 10 bytes throws
             ' here.
             Case 0
-                If pntffile(4) = 128 Then
+                If pntFile(4) = 128 Then
                     imagewidth = 128
                 Else
                     NotSupported()
                     Exit Sub
                 End If
             Case 1 To 12
-                imagewidth = pntffile(5) * &H100
+                imagewidth = pntFile(5) * &H100
             Case Else
                 NotSupported()
                 Exit Sub
         End Select
         ' Height follows the same rule from bytes 9 and 8.
-        Select Case pntffile(9)
+        Select Case pntFile(9)
             Case 0
-                If pntffile(8) = 128 Then
+                If pntFile(8) = 128 Then
                     imageheight = 128
                 Else
                     NotSupported()
                     Exit Sub
                 End If
             Case 1 To 12
-                imageheight = pntffile(9) * &H100
+                imageheight = pntFile(9) * &H100
             Case Else
                 NotSupported()
                 Exit Sub
@@ -132,7 +132,7 @@ Public Class Main
         Next
 
         Dim current As Integer = 0
-        For Each b In pntffile
+        For Each b In pntFile
             ' offset counts down from 20 while the header bytes go to initialbytes(0) through (19)
             ' in order. It then sits at -1, so every further byte is taken as a pixel.
             If offset > 0 Then
@@ -649,13 +649,13 @@ Public Class Main
                                     temp.SetPixel(i, f, img.GetPixel(i + (c1 * 256), f + (c2 * 256)))
                                 Next
                             Next
-                            Dim neme As String = IO.Path.GetFileNameWithoutExtension(SaveFileDialog2.FileName)
+                            Dim baseName As String = IO.Path.GetFileNameWithoutExtension(SaveFileDialog2.FileName)
                             ' The suffix is removed before it is added again, so it never doubles.
                             ' For example "Unnamed_sign_PaintingCanvas_C.pnt" on a 2x1 grid gives
                             ' "Unnamed-1-1_sign_PaintingCanvas_C.pnt" and
                             ' "Unnamed-1-2_sign_PaintingCanvas_C.pnt", row first, then column.
-                            neme = neme.Replace("_sign_PaintingCanvas_C", "")
-                            SavePnt(IO.Path.GetDirectoryName(SaveFileDialog2.FileName) & "/" & neme & "-" & (c2 + 1) & "-" & (c1 + 1) & "_sign_PaintingCanvas_C.pnt", temp, " " & (c2 + 1) & "-" & (c1 + 1))
+                            baseName = baseName.Replace("_sign_PaintingCanvas_C", "")
+                            SavePnt(IO.Path.GetDirectoryName(SaveFileDialog2.FileName) & "/" & baseName & "-" & (c2 + 1) & "-" & (c1 + 1) & "_sign_PaintingCanvas_C.pnt", temp, " " & (c2 + 1) & "-" & (c1 + 1))
                             temp.Dispose()
                         Next
                     Next
