@@ -213,8 +213,7 @@ Public Class Main
         ' native size, unaffected by zoom and aspect.
         SaveFileDialog1.FileName = IO.Path.GetFileNameWithoutExtension(OpenFileDialog1.FileName)
         If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Dim imgformat As System.Drawing.Imaging.ImageFormat = System.Drawing.Imaging.ImageFormat.Png
-            pbImage.Image.Save(SaveFileDialog1.FileName, imgformat)
+            pbImage.Image.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Png)
         End If
     End Sub
 
@@ -375,7 +374,7 @@ Public Class Main
                                             ' <=, a tie goes to the later palette entry. This loop
                                             ' starts at 0, so the Transparent entry takes part
                                             ' too.
-                                            Dim pixeldiff As Integer = System.Math.Sqrt((((getDiff(curr.R, _palette(x).Color.R) * 1) ^ 2) + ((getDiff(curr.G, _palette(x).Color.G) * 1) ^ 2) + ((getDiff(curr.B, _palette(x).Color.B) * 1) ^ 2)))
+                                            Dim pixeldiff As Integer = System.Math.Sqrt(getDiff(curr.R, _palette(x).Color.R) ^ 2 + getDiff(curr.G, _palette(x).Color.G) ^ 2 + getDiff(curr.B, _palette(x).Color.B) ^ 2)
                                             If pixeldiff <= differ Then
                                                 differ = pixeldiff
                                                 index = x
@@ -723,7 +722,7 @@ Public Class Main
                 If fs IsNot Nothing Then fs.Close()
             Catch
             End Try
-            MsgBox(gt("An error occured while trying to save the file:") & vbNewLine & ex.Message.ToString, MsgBoxStyle.Critical, "ARKpnt Editor - " & gt("Error!"))
+            MsgBox(gt("An error occured while trying to save the file:") & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ARKpnt Editor - " & gt("Error!"))
         End Try
         Me.Enabled = True
         Colors.Enabled = True
@@ -801,7 +800,7 @@ Public Class Main
     Private Sub Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Set version info into title
         Dim len As Integer = Application.ProductVersion.Length - 1
-        Dim tempstring As String = Application.ProductVersion.ToString
+        Dim tempstring As String = Application.ProductVersion
         For x As Integer = tempstring.Length - 1 To 0 Step -1
             If tempstring(x) <> "." Then
                 If tempstring(x) > "0" Then
@@ -1247,7 +1246,7 @@ Public Class Main
                             Dim differ As Integer = 9999999
                             For x As Integer = 1 To _palette.Count - 1
                                 If colorcbs(x).Checked Then
-                                    Dim pixeldiff As Integer = System.Math.Sqrt((((getDiff(curr.R, _palette(x).Color.R) * 1) ^ 2) + ((getDiff(curr.G, _palette(x).Color.G) * 1) ^ 2) + ((getDiff(curr.B, _palette(x).Color.B) * 1) ^ 2)))
+                                    Dim pixeldiff As Integer = System.Math.Sqrt(getDiff(curr.R, _palette(x).Color.R) ^ 2 + getDiff(curr.G, _palette(x).Color.G) ^ 2 + getDiff(curr.B, _palette(x).Color.B) ^ 2)
                                     If pixeldiff <= differ Then
                                         differ = pixeldiff
                                         index = x
