@@ -677,7 +677,7 @@ Public Class Main
     ''' so a 256x256 tile of a larger canvas yields exactly 65536 pixel bytes. Returns True on
     ''' success, and False after showing the error.
     ''' </summary>
-    Private Function SavePnt(filename As String, image As Bitmap, Optional text As String = "") As Object
+    Private Function SavePnt(filename As String, image As Bitmap, Optional text As String = "") As Boolean
         pbConvert.Value = 0
         pbConvert.Maximum = imageheight
         lblProgress.Text = gt("Saving .pnt file...") & text
